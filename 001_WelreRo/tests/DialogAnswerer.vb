@@ -1,0 +1,29 @@
+''' <summary>
+''' Answers the message boxes that the code under test shows, as a user would: it notes each
+''' message and clicks the next answer's button (OK when none is left). It works on Mono's message
+''' box form, from a timer that ticks inside the modal loop of the thread that made it.
+''' </summary>
+Public Class DialogAnswerer
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly Answers As Queue(Of String)
+    Private WithEvents Ticker As New Timer With {.Interval = 50}
+
+    Sub New(ParamArray answers() As String)
+        Me.Answers = New Queue(Of String)(answers)
+        Ticker.Start()
+    End Sub
+
+    Private Sub Ticker_Tick() Handles Ticker.Tick
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(i) i.GetType.Name = "MessageBoxForm" AndAlso i.Visible).ToArray
+            Messages.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+            Dim answer = If(Answers.Count > 0, Answers.Dequeue, "OK")
+            f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ticker.Dispose()
+    End Sub
+End Class
