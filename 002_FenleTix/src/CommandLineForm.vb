@@ -17,5 +17,12 @@ Partial Class CommandLineForm
             target.ForeColor = Color.Black
         End If
     End Sub
+
+    ''' <summary>
+    ''' How long a highlighted control stays highlighted.
+    ''' </summary>
+    Private Sub WaitBeforeReset()
+        Threading.Thread.Sleep(1000)
+    End Sub
 End Class
 End Namespace

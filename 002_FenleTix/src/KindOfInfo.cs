@@ -1,7 +1,6 @@
 using System.Windows.Forms;
 
 using Stax;
-using Stax.ComponentModel;
 using Stax.UI;
 
 namespace FenleTix

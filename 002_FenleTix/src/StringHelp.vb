@@ -7,5 +7,19 @@ Public Class StringHelp
             Return f.ReadToEnd
         End Using
     End Function
+
+    ''' <summary>
+    ''' The lines of a text; blank lines are left out.
+    ''' </summary>
+    Public Shared Function SplitLines(value As String) As String()
+        Return value.Split({vbCrLf, vbLf, vbCr}, StringSplitOptions.None).Where(Function(i) i.Trim <> "").ToArray
+    End Function
+
+    ''' <summary>
+    ''' Makes every line break a CRLF.
+    ''' </summary>
+    Public Shared Function FixBreak(value As String) As String
+        Return value.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).Replace(vbLf, vbCrLf)
+    End Function
 End Class
 End Namespace
