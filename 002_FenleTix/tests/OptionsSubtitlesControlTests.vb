@@ -13,9 +13,12 @@ Public Class OptionsSubtitlesControlTests
 
     ''' <summary>
     ''' Shows the control as its dialog does: unchecks VSRip, removes the first language and adds
-    ''' French through the selection box, then closes the form with the given result.
+    ''' French through the selection box, then closes the form; only OK saves.
     ''' </summary>
-    Private Sub EditAndClose(result As DialogResult)
+    <Theory>
+    <InlineData(DialogResult.OK, False, "English|French")>
+    <InlineData(DialogResult.Cancel, True, "German|English")>
+    Sub ClosingWithOKSavesTheValuesInTheListsOrder(result As DialogResult, vsRip As Boolean, languages As String)
         Using f As New Form, c As New OptionsSubtitlesControl, answerer As New DialogAnswerer
             f.Controls.Add(c)
             f.Show()
@@ -39,20 +42,9 @@ Public Class OptionsSubtitlesControlTests
             f.DialogResult = result
             f.Close()
         End Using
-    End Sub
 
-    <Fact>
-    Sub OKSavesTheValuesInTheListsOrder()
-        EditAndClose(DialogResult.OK)
-        Assert.False(p.AutoVSRip)
-        Assert.Equal({English, French}, p.AutoSubtitleLanguages)
-    End Sub
-
-    <Fact>
-    Sub CancelLeavesTheValues()
-        EditAndClose(DialogResult.Cancel)
-        Assert.True(p.AutoVSRip)
-        Assert.Equal({German, English}, p.AutoSubtitleLanguages)
+        Assert.Equal(vsRip, p.AutoVSRip)
+        Assert.Equal(languages, String.Join("|", p.AutoSubtitleLanguages))
     End Sub
 
     <Fact>
