@@ -4,16 +4,27 @@ Namespace Stax
 ''' paths. Each folder ends with a separator.
 ''' </summary>
 Public Class Macro
+    Private Shared Function GetMacros() As (Name As String, Description As String, Value As String)()
+        Return {("%startup_dir%", "Folder of the program.", Application.StartupPath.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar),
+                ("%temp_dir%", "Folder for temporary files.", IO.Path.GetTempPath)}
+    End Function
+
     Shared Function GetTips() As StringPairList
         Dim ret As New StringPairList
-        ret.Add("%startup_dir%", "Folder of the program.")
-        ret.Add("%temp_dir%", "Folder for temporary files.")
+
+        For Each i In GetMacros()
+            ret.Add(i.Name, i.Description)
+        Next
+
         Return ret
     End Function
 
     Shared Function Solve(value As String) As String
-        value = value.Replace("%startup_dir%", Application.StartupPath.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar)
-        Return value.Replace("%temp_dir%", IO.Path.GetTempPath)
+        For Each i In GetMacros()
+            value = value.Replace(i.Name, i.Value)
+        Next
+
+        Return value
     End Function
 
     ''' <summary>
