@@ -10,31 +10,29 @@ display() {
 }
 
 case "$1" in
+test|setup|fenletix|example)
+    sh tasks.sh deps
+    display;;
+esac
+
+case "$1" in
 deps)
     command -v mono >/dev/null && command -v Xvfb >/dev/null && command -v openbox >/dev/null && command -v cc >/dev/null ||
         { apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y mono-complete xvfb openbox gcc; };;
 test)
-    sh tasks.sh deps
-    display
     dotnet build 002_FenleTix/example
     for t in 001_WelreRo/tests 002_FenleTix/tests; do
         dotnet build $t
         mono $t/bin/Debug/net48/xunit.console.exe $t/bin/Debug/net48/*.Tests.dll -noshadow
     done;;
 setup)
-    sh tasks.sh deps
-    display
     dotnet build 001_WelreRo/src
     stubs/beside 001_WelreRo/src/bin/Debug/net48
     PATH="$PWD/stubs:$PATH" mono 001_WelreRo/src/bin/Debug/net48/WelreRo.exe;;
 fenletix)
-    sh tasks.sh deps
-    display
     dotnet build 002_FenleTix/src
     mono 002_FenleTix/src/bin/Debug/net48/FenleTix.exe;;
 example)
-    sh tasks.sh deps
-    display
     dotnet build 002_FenleTix/example
     mono 002_FenleTix/example/bin/Debug/net48/Example.exe "$2";;
 *)
