@@ -35,7 +35,9 @@ Module Example
                     f.ShowDialog()
                 End Using
             Case "CLIScriptEditorForm"
-                Application.Run(New CLIScriptEditorForm(False))
+                Using f As New CLIScriptEditorForm(False)
+                    f.ShowDialog()
+                End Using
             Case "MacrosEditor"
                 Host(New PropertyGrid With {.Dock = DockStyle.Fill, .SelectedObject = New Settings}, 400, 200)
         End Select
