@@ -9,12 +9,22 @@ Public Class MainForm
     Inherits FormBase
 
     ''' <summary>
-    ''' Shows a local help file in the program's help window, as text.
+    ''' Shows a help file, local or an http(s) URL, in the program's help window, as text.
     ''' </summary>
     Sub OpenHelpURL(url As String)
         Dim f As New HelpForm
-        f.Doc.WriteStart(IO.Path.GetFileName(url))
-        f.Doc.WriteP(StringHelp.ReadFile(url))
+
+        If url Like "http://*" OrElse url Like "https://*" Then
+            f.Doc.WriteStart(IO.Path.GetFileName(New Uri(url).LocalPath))
+
+            Using c As New Net.WebClient
+                f.Doc.WriteP(c.DownloadString(url))
+            End Using
+        Else
+            f.Doc.WriteStart(IO.Path.GetFileName(url))
+            f.Doc.WriteP(StringHelp.ReadFile(url))
+        End If
+
         f.Show()
     End Sub
 End Class

@@ -60,6 +60,26 @@ Public Class CmdlScriptControlTests
         Control.bHelp.PerformClick()
         Assert.Contains("--crf quality", TakeHelp)
         Assert.Equal(1, raised)
+
+        ' A remote URL is downloaded and titled with the file name of its path.
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
+
+        Using listener As New Net.HttpListener
+            listener.Prefixes.Add($"http://localhost:{port}/")
+            listener.Start()
+            Threading.Tasks.Task.Run(Sub()
+                                         Dim response = listener.GetContext.Response
+                                         Dim bytes = Text.Encoding.UTF8.GetBytes("--preset slow")
+                                         response.OutputStream.Write(bytes, 0, bytes.Length)
+                                         response.Close()
+                                     End Sub)
+            Control.HelpFile = $"http://localhost:{port}/h.txt"
+            Control.bHelp.PerformClick()
+            Assert.Matches("^h\.txt\s+--preset slow", TakeHelp)
+        End Using
     End Sub
 
     <Fact>
