@@ -42,12 +42,13 @@ namespace FenleTix
 
         void bExecute_Click(object sender, EventArgs e)
         {
-            BackgroundWorker.RunWorkerAsync();
+            if(!BackgroundWorker.IsBusy)
+                BackgroundWorker.RunWorkerAsync(tbPreview.Text);
         }
 
         void BackgroundWorker_DoWork(object sender, DoWorkEventArgs e)
         {
-            string[] commandLines = StringHelp.SplitLines(tbPreview.Text);
+            string[] commandLines = StringHelp.SplitLines((string)e.Argument);
 
             foreach(string commandLine in commandLines)
             {

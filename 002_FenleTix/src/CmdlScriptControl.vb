@@ -155,9 +155,9 @@ Public Class CmdlScriptControl
     End Sub
 
     Private Sub BackgroundWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker.DoWork
-        ' Runs the Preview text, so each command line has its macros already solved. Blank or
-        ' empty preview text starts whatever SplitLines returns.
-        For Each i In StringHelp.SplitLines(tbPreview.Text)
+        ' Runs the Preview text, handed over by bExecute_Click, so each command line has its macros
+        ' already solved. Blank or empty preview text starts whatever SplitLines returns.
+        For Each i In StringHelp.SplitLines(CStr(e.Argument))
             Dim proc As New Stax.ProcessWrapper
             proc.CommandLine = i
             proc.Wait = True
@@ -196,8 +196,9 @@ Public Class CmdlScriptControl
     End Sub
 
     Private Sub bExecute_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bExecute.Click
-        ' Called from the UI thread; the work runs on the BackgroundWorker.
-        BackgroundWorker.RunWorkerAsync()
+        ' Called from the UI thread; the work runs on the BackgroundWorker, and a click while it is
+        ' still busy is ignored.
+        If Not BackgroundWorker.IsBusy Then BackgroundWorker.RunWorkerAsync(tbPreview.Text)
     End Sub
 End Class
 End Namespace

@@ -20,6 +20,7 @@ Public Class CLIScriptEditorFormTests
             f.Show()
             f.tbCommandline.Text = TwoCommandLines(folder)
             f.bExecute.PerformClick()
+            f.bExecute.PerformClick()
             AssertRanInOrder(folder)
             Pump.Until(Function() Not f.BackgroundWorker.IsBusy)
         End Using

@@ -39,6 +39,8 @@ Public Class CmdlScriptControlTests
         Control.SetCmdlDefaults()
         Control.tbEdit.Text = TwoCommandLines(folder)
         Control.bExecute.PerformClick()
+        ' A click while the lines still run is ignored.
+        Control.bExecute.PerformClick()
         AssertRanInOrder(folder)
         ' The worker reports its end through the message loop.
         Pump.Until(Function() Not Control.BackgroundWorker.IsBusy)
