@@ -10,6 +10,17 @@ Public Class NumEditTests
         n.Value = -5
         Assert.Equal(0, n.Value)
 
+        ' Typed text is read in the invariant form that the box shows, whatever the culture.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            n.Text = "2.5"
+            n.ApplyValue()
+            Assert.Equal(2.5, n.Value)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+
         ' Minimum moves Maximum and the value along.
         n.Minimum = 60
         Assert.Equal(60, n.Maximum)
@@ -53,8 +64,12 @@ Public Class NumEditTests
         Dim n As New NumEdit
         Assert.Throws(Of ArgumentException)(Sub() n.DecimalPlaces = 16)
         Assert.Throws(Of ArgumentException)(Sub() n.DecimalPlaces = -1)
-        Assert.Throws(Of ArgumentException)(Sub() n.Increment = 2)
-        n.DecimalPlaces = 1
+        ' The increment must fit the decimal places, once they are set.
+        n.Increment = 0.25
+        n.DecimalPlaces = 0
         n.Increment = 1
+        Assert.Throws(Of ArgumentException)(Sub() n.Increment = 0.5)
+        n.DecimalPlaces = 1
+        n.Increment = 0.5
     End Sub
 End Class

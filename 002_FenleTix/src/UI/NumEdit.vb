@@ -65,9 +65,9 @@ Friend Class NumEdit
             ' disabled included, fills light blue.
             Dim value = Parent.Enabled AndAlso Not Parent.ContainsFocus AndAlso Not MouseIsOver
 
-            pevent.Graphics.FillRectangle(
-                New SolidBrush(If(value, Parent.BackColor, Color.LightBlue)),
-                ClientRectangle)
+            Using brush As New SolidBrush(If(value, Parent.BackColor, Color.LightBlue))
+                pevent.Graphics.FillRectangle(brush, ClientRectangle)
+            End Using
 
             If Not Parent.Enabled OrElse (Not Parent.ContainsFocus AndAlso Not MouseIsOver) Then
                 pevent.Graphics.DrawRectangle(SystemPens.GrayText, ClientRectangle)
@@ -170,10 +170,10 @@ Friend Class NumEdit
     End Sub
 
     Sub ApplyValue()
-        ' CDbl follows the current culture and throws on text that is not numeric. An unchanged
-        ' value skips SetValue and its change notification.
-        If CDbl(m_Edit.Text) <> m_Value Then
-            SetValue(CDbl(m_Edit.Text))
+        ' The text is read in the invariant culture that SetValue writes, and text that is not
+        ' numeric throws. An unchanged value skips SetValue and its change notification.
+        If Double.Parse(m_Edit.Text, CultureInfo.InvariantCulture) <> m_Value Then
+            SetValue(Double.Parse(m_Edit.Text, CultureInfo.InvariantCulture))
         End If
     End Sub
 
@@ -299,7 +299,7 @@ Friend Class NumEdit
 
     WriteOnly Property Increment() As Double
         Set(Value As Double)
-            If Value > DecimalPlaces^10 Then
+            If DecimalPlaces >= 0 AndAlso Math.Round(Value, DecimalPlaces) <> Value Then
                 Throw New ArgumentException("value is larger than the number of decimal places allow")
             End If
 
