@@ -62,10 +62,11 @@ namespace FenleTix
             {
                 SettingBag<string> nameSetting = new SettingBag<string>(Name);
                 SettingBag<StreamType> outputTypeSetting = new SettingBag<StreamType>(OutputType);
+                SettingBag<string> commandLinesSetting = new SettingBag<string>(CommandLines.Value);
 
                 f.SettingTreeView.AddSetting(new TextBoxTreeNodeSetting("Name", "General", nameSetting, null));
                 f.SettingTreeView.AddSetting(new ComboboxTreeNodeSetting<StreamType>("Output Type", "General", outputTypeSetting, null));
-                f.SettingTreeView.AddSetting(new CLIScriptTreeNodeSetting("Command Lines", "General", CommandLines, "Multiple command lines may be executed using a new line as separator. The command lines may contain macros.", false));
+                f.SettingTreeView.AddSetting(new CLIScriptTreeNodeSetting("Command Lines", "General", commandLinesSetting, "Multiple command lines may be executed using a new line as separator. The command lines may contain macros.", false));
 
                 f.SettingTreeView.Nodes[0].ExpandAll();
                 f.Document.WriteTable("Macros", Macro.GetTips());
@@ -76,6 +77,7 @@ namespace FenleTix
                 {
                     Name = nameSetting.Value;
                     OutputTypeValue = outputTypeSetting.Value;
+                    CommandLines = commandLinesSetting;
                 }
 
                 return dr;
