@@ -62,13 +62,13 @@ Public Class MainForm
                 ' renaming an item without changing its Case skips it silently.
                 Select Case i.Text
                     Case "AviSynth"
-                        Dim proc As New Process
+                        Using proc As New Process
+                            proc.StartInfo.FileName = Path.Combine(Application.StartupPath, "Avisynth 2.5.8.exe")
+                            proc.Start()
+                            proc.WaitForExit()
 
-                        proc.StartInfo.FileName = Path.Combine(Application.StartupPath, "Avisynth 2.5.8.exe")
-                        proc.Start()
-                        proc.WaitForExit()
-
-                        HandleExitCode(i.Text, proc.ExitCode)
+                            HandleExitCode(i.Text, proc.ExitCode)
+                        End Using
                     Case "AviSynth plugins"
                         Dim pluginDir As String = Nothing
                         Dim key = Registry.LocalMachine.OpenSubKey("SOFTWARE\AviSynth")
@@ -88,24 +88,26 @@ Public Class MainForm
                             File.Copy(filePath, pluginDir & "\" & Path.GetFileName(filePath), True)
                         Next
 
-                        ' Runs without waiting, and /s suppresses regsvr32's dialogs.
-                        Process.Start("regsvr32", "/s " + ControlChars.Quote + Path.Combine(pluginDir, "VSFilter.dll") + ControlChars.Quote)
+                        ' Runs without waiting, and /s suppresses regsvr32's dialogs. Disposing the
+                        ' Process object only releases its handle.
+                        Using Process.Start("regsvr32", "/s " + ControlChars.Quote + Path.Combine(pluginDir, "VSFilter.dll") + ControlChars.Quote)
+                        End Using
                     Case "MKVToolnix"
-                        Dim proc As New Process
+                        Using proc As New Process
+                            proc.StartInfo.FileName = Path.Combine(Application.StartupPath, "mkvtoolnix 2.9.5.exe")
+                            proc.Start()
+                            proc.WaitForExit()
 
-                        proc.StartInfo.FileName = Path.Combine(Application.StartupPath, "mkvtoolnix 2.9.5.exe")
-                        proc.Start()
-                        proc.WaitForExit()
-
-                        HandleExitCode(i.Text, proc.ExitCode)
+                            HandleExitCode(i.Text, proc.ExitCode)
+                        End Using
                     Case "XviD"
-                        Dim proc As New Process
+                        Using proc As New Process
+                            proc.StartInfo.FileName = Path.Combine(Application.StartupPath, "Xvid 1.2.2.exe")
+                            proc.Start()
+                            proc.WaitForExit()
 
-                        proc.StartInfo.FileName = Path.Combine(Application.StartupPath, "Xvid 1.2.2.exe")
-                        proc.Start()
-                        proc.WaitForExit()
-
-                        HandleExitCode(i.Text, proc.ExitCode)
+                            HandleExitCode(i.Text, proc.ExitCode)
+                        End Using
 
                         Dim key = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Drivers32", True)
 
@@ -113,13 +115,13 @@ Public Class MainForm
                             key.SetValue("VIDC.YV12", Path.Combine(Environment.SystemDirectory, "xvidvfw.dll"))
                         End Using
                     Case "Haali Media Splitter"
-                        Dim proc As New Process
+                        Using proc As New Process
+                            proc.StartInfo.FileName = Path.Combine(Application.StartupPath, "Haali Media Splitter 09-01-11.exe")
+                            proc.Start()
+                            proc.WaitForExit()
 
-                        proc.StartInfo.FileName = Path.Combine(Application.StartupPath, "Haali Media Splitter 09-01-11.exe")
-                        proc.Start()
-                        proc.WaitForExit()
-
-                        HandleExitCode(i.Text, proc.ExitCode)
+                            HandleExitCode(i.Text, proc.ExitCode)
+                        End Using
                 End Select
             Next
         Catch ex As Exception
