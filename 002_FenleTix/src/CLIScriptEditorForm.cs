@@ -12,7 +12,7 @@ namespace FenleTix
     {
         public CLIScriptEditorForm(bool isScript)
         {
-            ActivatedFirstTime += CLIEditorForm_ActivatedFirstTime;
+            ActivatedFirstTime += CLIScriptEditorForm_ActivatedFirstTime;
 
             InitializeComponent();
 
@@ -65,7 +65,7 @@ namespace FenleTix
                 form.ShowDialog();
         }
 
-        void CLIEditorForm_ActivatedFirstTime()
+        void CLIScriptEditorForm_ActivatedFirstTime()
         {
             if(!ShortcutModule.s.StringList.Contains(this.GetType().FullName))
             {

@@ -191,7 +191,7 @@ Public Class CmdlScriptControl
     ''' <summary>
     ''' Raised on every text change, including assignments through HelpFile.
     ''' </summary>
-    Private Sub tbParameterFile_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbHelpFile.TextChanged
+    Private Sub tbHelpFile_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbHelpFile.TextChanged
         RaiseEvent ParameterFileTextChanged()
     End Sub
 

@@ -15,7 +15,7 @@ Public Class OptionsSubtitlesControl
         UpdateControls()
     End Sub
 
-    Private Sub OptionsGeneralControl_FormClosingOK() Handles Me.FormClosingOK
+    Private Sub OptionsSubtitlesControl_FormClosingOK() Handles Me.FormClosingOK
         p.AutoVSRip = cbVSRip.Checked
         ' Rebuilt from the list box only on confirmation, so cancelling leaves the saved languages
         ' untouched and the saved order follows the list.
