@@ -87,7 +87,7 @@ Friend Class NumEdit
 
                     ' The tick thread steps every 70 ms while the cursor stays over the button and
                     ' ends once it leaves.
-                    TickThread = New Thread(Sub() ActionThreadtMethod)
+                    TickThread = New Thread(Sub() ActionThreadMethod)
 
                     TickThread.Start()
 
@@ -113,7 +113,7 @@ Friend Class NumEdit
             End If
         End Sub
 
-        Private Sub ActionThreadtMethod()
+        Private Sub ActionThreadMethod()
             Debug.WriteLine("start tick thread")
 
             While True
