@@ -247,7 +247,7 @@ Friend Class NumEdit
 
     Sub SetValue(value As Double)
         ' Example: with a Minimum of 0 and a Maximum of 51, a value of 60 becomes 51.
-        value = Math.Max(Math.Min(value, CDbl(Maximum)), CDbl(Minimum))
+        value = Math.Max(Math.Min(value, Maximum), Minimum)
         m_Value = value
 
         m_Edit.Text = If(m_Edit.Multiline,
