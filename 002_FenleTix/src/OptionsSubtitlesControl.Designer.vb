@@ -2,8 +2,6 @@ Namespace FenleTix
 Partial Class OptionsSubtitlesControl
     Inherits FenleTix.UI.DialogControl
 
-    Private FormInitLabel1 As Object
-
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
