@@ -108,8 +108,9 @@ Friend Class NumEdit
             If IsHandleCreated AndAlso Parent.Enabled Then
                 Invalidate()
 
-                ' Releasing the button stops the repeat.
-                TickThread?.Abort()
+                ' Releasing the button stops the repeat: the tick thread ends at its next tick. No
+                ' Thread.Abort, which under Mono can land in Debug.WriteLine and end the program.
+                TickThread = Nothing
             End If
         End Sub
 
@@ -120,7 +121,8 @@ Friend Class NumEdit
                 Thread.Sleep(70)
 
                 ' This runs off the UI thread, so each step is marshalled back with Invoke.
-                If ClientRectangle.Contains(MousePosition.ToPoint.InvokeScreenToControl(Me)) Then
+                If TickThread Is Thread.CurrentThread AndAlso
+                    ClientRectangle.Contains(MousePosition.ToPoint.InvokeScreenToControl(Me)) Then
                     Invoke(Sub() StepUpDown())
                     Debug.WriteLine("tick")
                 Else
